@@ -176,7 +176,7 @@ L0:
         Dim dblGallons As Double
         Dim dblPrice As Double
         Dim dtmDate As Date
-        Dim lngCount As Long
+        Dim lngCount As Integer
         Dim lngStop As Long
         Dim intVehicle As Integer
         Dim intEvent As Integer
@@ -275,6 +275,7 @@ L0:     MsgBox("Error:" & vbLf & Err.Description)
 
     Private Sub mnuEditVehicles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEditVehicles.Click
         frmEditVehicles.ShowDialog()
+        OnActivated(EventArgs.Empty)
     End Sub
 
     Private Sub mnuAvailableEvents_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAvailableEvents.Click
@@ -435,6 +436,7 @@ L0:
                 blnResult = funExecuteSQL("DELETE FROM tblEventData WHERE intEventDataID=" & intEventDataID.ToString, intRows)
                 cboEvent.Text = strEvent
                 cboVehicle.Text = strVehicle
+                subLoadEventData(Trim(Microsoft.VisualBasic.Right(cboVehicle.Text, 100)), Trim(Microsoft.VisualBasic.Right(cboEvent.Text, 100)))
                 Cursor.Current = Cursors.Default
             End If
         End If
@@ -506,6 +508,7 @@ L0:
 
     Private Sub mnuRegister_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRegister.Click
         frmRegistration.ShowDialog()
+        OnActivated(EventArgs.Empty)
     End Sub
 
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
