@@ -110,4 +110,59 @@ Module Runner
         Modal(Of frmMain)(Sub() CarMaintenanceAndFuelEfficiency.My.MyApplication.Main(New String() {}), steps)
     End Sub
 
+    ''' <summary>
+    ''' Adds a vehicle in Menu > Edit Vehicles as a user types it, and closes the dialog without
+    ''' saving again.
+    ''' </summary>
+    Sub AddVehicle(ByVal year As String, ByVal brand As String, ByVal model As String)
+        Modal(Of frmEditVehicles)(AddressOf Forms.frmMain.mnuEditVehicles.PerformClick,
+            Sub()
+                With Forms.frmEditVehicles
+                    .mnuInsert.PerformClick()
+                    .cboYear.Text = year
+                    .txtBrand.Text = brand
+                    .txtModel.Text = model
+                    .mnuSave.PerformClick()
+                End With
+                Answers.Enqueue(DialogResult.No)
+            End Sub)
+    End Sub
+
+    ''' <summary>Picks the item whose text starts with the label, as a user picks it in the list.</summary>
+    Sub Pick(ByVal list As ComboBox, ByVal label As String)
+        list.SelectedIndex = list.Items.Cast(Of Object).ToList().FindIndex(Function(item) item.ToString().StartsWith(label & Space(100)))
+    End Sub
+
+    ''' <summary>Types a value into a field and leaves it.</summary>
+    Sub TypeInto(ByVal field As Control, ByVal text As String)
+        field.Focus()
+        field.Text = text
+        field.Parent.Focus()
+    End Sub
+
+    ''' <summary>Saves a new entry on the main window for the vehicle and event picked by label.</summary>
+    Sub AddEntry(ByVal vehicle As String, ByVal eventName As String, ByVal day As Date, ByVal miles As String, ByVal gallons As String, ByVal price As String)
+        With Forms.frmMain
+            Pick(.cboVehicle, vehicle)
+            Pick(.cboEvent, eventName)
+            .mcEventDate.SelectionStart = day
+            TypeInto(.txtMiles, miles)
+            TypeInto(.txtGallons, gallons)
+            TypeInto(.txtPrice, price)
+            .mnuSave.PerformClick()
+        End With
+    End Sub
+
+    ''' <summary>The rows of the report that the menu item opens, each as "cell|cell|...".</summary>
+    Function Report(ByVal menu As MenuItem) As List(Of String)
+        Dim rows As New List(Of String)
+        Modal(Of frmReports)(AddressOf menu.PerformClick,
+            Sub()
+                For Each row As ListViewItem In Forms.frmReports.lvwReport.Items
+                    rows.Add(String.Join("|", row.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(cell) cell.Text)))
+                Next
+            End Sub)
+        Return rows
+    End Function
+
 End Module
