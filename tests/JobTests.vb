@@ -12,6 +12,7 @@ Module JobTests
                     Assert(Trim(.cboEvent.Items(8).ToString()) = "[Gas Top Off]" & Space(100) & "[1]", "event item: " & .cboEvent.Items(8).ToString())
                 End With
                 Assert(Messages.Single().Contains("Menu > Edit Vehicles"), "help message: " & String.Join("|", Messages))
+                Assert(funGetRegistryKey("SOFTWARE\ObbeVik\CarMaintenanceAndFuelEfficiency", "Run") <> "", "trial start recorded")
             End Sub)
     End Sub
 
@@ -26,6 +27,10 @@ Module JobTests
                     Sub()
                         With Forms.frmEditVehicles
                             Assert(.lvwVehicles.Items.Count = 1 AndAlso .lvwVehicles.Items(0).SubItems(1).Text = "Ford", "vehicle listed in the dialog")
+                            .lvwVehicles.Items(0).Selected = True
+                            .mnuInsert.PerformClick()
+                            Assert(.txtBrand.Text = "" AndAlso .txtVehicleID.Text = "0", "Insert Empty Entry clears the fields")
+                            .lvwVehicles.Items(0).Selected = False
                             .lvwVehicles.Items(0).Selected = True
                             .txtModel.Text = "Fiesta"
                         End With
@@ -156,6 +161,7 @@ Module JobTests
                             Assert(.lblCopy.Text = "© " & Year(Now) & " ObbeVik, Inc.", .lblCopy.Text)
                             Assert(.lblRegistration.Text.StartsWith("CarMaintenanceAndFuelEfficiency: Unregistered."), .lblRegistration.Text)
                             .MenuItem1.PerformClick()
+                            Assert(Not .Visible, "Close closes it")
                         End With
                     End Sub)
             End Sub)

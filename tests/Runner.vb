@@ -1,7 +1,5 @@
 ' Runs each test in a process of its own, with a fresh CMAFE.sdf made from the project's schema
 ' and a Mono registry of its own, then prints "N passed, N failed".
-Imports System.IO
-Imports System.Reflection
 
 Module Runner
 

@@ -1,6 +1,5 @@
 ' Part of the SQL Server Compact stand-in: rewrites the SQL Server Compact syntax that the program
 ' sends into SQLite's, leaving the computing to SQLite.
-Imports System.Globalization
 
 Friend Module SqlDialect
 

@@ -1,8 +1,6 @@
 ' Stand-in for SQL Server Compact (System.Data.SqlServerCe), which no registry serves and whose
 ' engine is Windows-only. Every statement goes to SQLite through Mono.Data.Sqlite, once SqlDialect
 ' has rewritten the SQL Server Compact syntax in it; SQLite computes every result.
-Imports System.Data.Common
-Imports Mono.Data.Sqlite
 
 Public Enum ResultSetOptions
     None = 0
@@ -53,6 +51,10 @@ Public Class SqlCeCommand
     Public Property CommandText As String
     Public ReadOnly Property Parameters As New SqlCeParameterCollection
 
+    ''' <summary>
+    ''' The statement as SQLite takes it. The columns declared DATETIME tell which text literals are
+    ''' dates.
+    ''' </summary>
     Private Function ToEngine() As SqliteCommand
         Dim dateColumns As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         Dim command As SqliteCommand = Connection.Engine.CreateCommand()
@@ -77,7 +79,7 @@ Public Class SqlCeCommand
         Return ToEngine().ExecuteReader()
     End Function
 
+    ''' <summary>Nothing is held: each statement runs on a SQLite command of its own.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        Parameters.Items.Clear()
     End Sub
 End Class
