@@ -23,7 +23,8 @@ Module Runner
         Dim failed As Integer = 0
         For Each test As MethodInfo In GetType(Runner).Assembly.GetTypes().Where(Function(t) t.Name.EndsWith("Tests")).SelectMany(Function(t) t.GetMethods(BindingFlags.Public Or BindingFlags.Static))
             Dim start As New ProcessStartInfo("mono", """" & Assembly.GetExecutingAssembly().Location & """ " & test.DeclaringType.Name & "." & test.Name) With {.UseShellExecute = False}
-            start.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(Path.GetTempPath(), "cmafe-registry-" & Guid.NewGuid().ToString())
+            Dim registry As String = Path.Combine(Path.GetTempPath(), "cmafe-registry-" & Guid.NewGuid().ToString())
+            start.EnvironmentVariables("MONO_REGISTRY_PATH") = registry
             Using child As Process = Process.Start(start)
                 If Not child.WaitForExit(120000) Then
                     child.Kill()
@@ -31,6 +32,7 @@ Module Runner
                 End If
                 If child.HasExited AndAlso child.ExitCode = 0 Then passed += 1 Else failed += 1
             End Using
+            If Directory.Exists(registry) Then Directory.Delete(registry, True)
         Next
         Console.WriteLine(passed & " passed, " & failed & " failed")
         Return If(failed = 0, 0, 1)
