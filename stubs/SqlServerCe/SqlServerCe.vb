@@ -18,8 +18,21 @@ Public Class SqlCeConnection
         Engine = New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = CStr(settings("Data Source")), .FailIfMissing = True}.ToString)
     End Sub
 
+    ''' <summary>The columns declared DATETIME, read from the file's schema at the first Open.</summary>
+    Friend DateColumns As HashSet(Of String)
+
     Public Sub Open()
         Engine.Open()
+        If DateColumns IsNot Nothing Then Return
+        DateColumns = New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        Using command As SqliteCommand = Engine.CreateCommand()
+            command.CommandText = "SELECT p.name FROM sqlite_master m, pragma_table_info(m.name) p WHERE m.type = 'table' AND p.type = 'DATETIME'"
+            Using reader As IDataReader = command.ExecuteReader()
+                While reader.Read()
+                    DateColumns.Add(reader.GetString(0))
+                End While
+            End Using
+        End Using
     End Sub
 
     Public Sub Close()
@@ -56,15 +69,8 @@ Public Class SqlCeCommand
     ''' dates.
     ''' </summary>
     Private Function ToEngine() As SqliteCommand
-        Dim dateColumns As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         Dim command As SqliteCommand = Connection.Engine.CreateCommand()
-        command.CommandText = "SELECT p.name FROM sqlite_master m, pragma_table_info(m.name) p WHERE m.type = 'table' AND p.type = 'DATETIME'"
-        Using reader As IDataReader = command.ExecuteReader()
-            While reader.Read()
-                dateColumns.Add(reader.GetString(0))
-            End While
-        End Using
-        command.CommandText = SqlDialect.ToSqlite(CommandText, dateColumns)
+        command.CommandText = SqlDialect.ToSqlite(CommandText, Connection.DateColumns)
         command.Parameters.AddRange(Parameters.Items.ToArray())
         Return command
     End Function
