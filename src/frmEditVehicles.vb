@@ -210,8 +210,9 @@ myError:
         Cursor.Current = Cursors.WaitCursor
         subSaveVehicles()
         ' The reload picks up IDs for newly inserted rows, so a later save updates those rows
-        ' instead of inserting them again.
-        subLoadVehiclesToListView()
+        ' instead of inserting them again. A save cancelled with a brand or model typed is not
+        ' reloaded, so that typing stays.
+        If txtBrand.Text = "" And txtModel.Text = "" Then subLoadVehiclesToListView()
         Cursor.Current = Cursors.Default
     End Sub
 

@@ -160,6 +160,7 @@ L0:
         Exit Sub
 L0:
         MsgBox("Error:" & vbLf & Err.Description)
+        sqlCE.Close()
     End Sub
 
     ''' <summary>
@@ -460,6 +461,8 @@ L0:
     End Sub
 
     Private Sub mnuMaintenance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMaintenance.Click
+        On Error GoTo L0
+
         Dim intPosition As Integer
         Dim strVehicle As String
 
@@ -474,9 +477,14 @@ L0:
         End If
         frmReports.subLoadReport("Maintenance", intPosition)
         frmReports.ShowDialog()
+        Exit Sub
+L0:
+        MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
     Private Sub mnuFuelEconomy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFuelEconomy.Click
+        On Error GoTo L0
+
         Dim intPosition As Integer
         Dim strVehicle As String
 
@@ -489,9 +497,14 @@ L0:
         End If
         frmReports.subLoadReport("Fuel Economy", intPosition)
         frmReports.ShowDialog()
+        Exit Sub
+L0:
+        MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
     Private Sub mnuCostOfOwnership_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCostOfOwnership.Click
+        On Error GoTo L0
+
         Dim intPosition As Integer
         Dim strVehicle As String
 
@@ -504,6 +517,9 @@ L0:
         End If
         frmReports.subLoadReport("Cost of Ownership", intPosition)
         frmReports.ShowDialog()
+        Exit Sub
+L0:
+        MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
     Private Sub mnuRegister_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRegister.Click

@@ -247,6 +247,8 @@ Public Class frmReports
 
 Err_Handler:
         MsgBox("Error:" + Chr(10) + Err.Description)
+        If Not rs Is Nothing Then rs.Close()
+        sqlCE.Close()
 
     End Sub
 

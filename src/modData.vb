@@ -34,12 +34,13 @@ Module modData
 
 Err_Handler:
         MsgBox("Error:" + Chr(10) + Err.Description)
+        sqlCE.Close()
         funExecuteSQL = False
 
     End Function
 
 
-    Public Function funExecuteQuerySQL(ByVal strSQLLocal As String, ByRef intRowsAffected As Integer, ByRef varRS(,) As VariantType) As Boolean
+    Public Function funExecuteQuerySQL(ByVal strSQLLocal As String, ByRef intRowsAffected As Integer, ByRef varRS(,) As Object) As Boolean
         '-- Execute a SQL Select command.
 
         On Error GoTo Err_Handler
@@ -48,6 +49,7 @@ Err_Handler:
         Dim rs As IDataReader
         Dim intCount As Integer
         Dim intCol As Integer
+        Dim varOld(,) As Object
 
 
         sqlCE.Open()
@@ -66,22 +68,27 @@ Err_Handler:
 
 
             intCount = intCount + 1
+            ' The rows read so far are copied over: the row count is the first dimension, which
+            ' ReDim Preserve cannot change.
+            varOld = varRS
             ReDim varRS(intCount, rs.FieldCount)
+            Array.Copy(varOld, varRS, varOld.Length)
 
             If intCount = 1 Then
                 For intCol = 0 To (rs.FieldCount - 1)
-                    varRS(0, intCol) = CType(rs.GetName(intCol), Integer)
+                    varRS(0, intCol) = rs.GetName(intCol)
                 Next
             End If
 
             For intCol = 0 To (rs.FieldCount - 1)
-                varRS(intCount, intCol) = CType(rs(intCol), Integer)
+                varRS(intCount, intCol) = rs(intCol)
             Next
         Loop
 
         ' Counts only the data rows read, not the header row.
         intRowsAffected = intCount
 
+        rs.Close()
         sqlCE.Close()
         funExecuteQuerySQL = True
 
@@ -89,6 +96,8 @@ Err_Handler:
 
 Err_Handler:
         MsgBox("Error:" + Chr(10) + Err.Description)
+        If Not rs Is Nothing Then rs.Close()
+        sqlCE.Close()
         funExecuteQuerySQL = False
 
     End Function
@@ -125,6 +134,7 @@ Err_Handler:
             lngValue = CInt(rs(0))
         Loop
 
+        rs.Close()
         sqlCE.Close()
 
 Err_Exit:
@@ -134,6 +144,8 @@ Err_Exit:
 
 Err_Handler:
         MsgBox("Error:" + Chr(10) + Err.Description)
+        If Not rs Is Nothing Then rs.Close()
+        sqlCE.Close()
         GoTo Err_Exit
     End Function
 

@@ -60,6 +60,10 @@ Module JobTests
             Sub()
                 AddVehicle("2005", "Ford", "Focus")
                 With Forms.frmMain
+                    ' A vehicle typed, not picked, has no ID: its error leaves the database usable.
+                    .cboVehicle.Text = "Ford"
+                    Pick(.cboEvent, "Oil Change")
+                    Assert(Messages.Last().StartsWith("Error:"), Messages.Last())
                     Pick(.cboVehicle, "2005 Ford Focus")
                     Pick(.cboEvent, "[Gas Top Off]")
                     .mcEventDate.SelectionStart = #12/1/2026#
@@ -88,6 +92,7 @@ Module JobTests
                     Assert(.lvwEvents.Items.Count = 0, "deleted entry gone from the list")
                     Assert(funExecuteQuerySQLCount("SELECT COUNT(*) FROM tblEventData") = 0, "deleted entry gone from the table")
                 End With
+                Assert(Messages.Where(Function(m) m.StartsWith("Error:")).Count() = 1, String.Join("|", Messages))
             End Sub)
     End Sub
 
@@ -105,12 +110,21 @@ Module JobTests
                     Assert(Report(.mnuFuelEconomy).Single() = "2005 Ford Focus|27.5", "Fuel Economy of one vehicle")
                     Assert(String.Join(",", Report(.mnuCostOfOwnership)) = "2005 Ford Focus|[Gas Top Off]|2026/02/01|30,2005 Ford Focus|[Gas Top Off]|2026/12/01|35,Total Cost of Ownership|||65.00", "Cost of Ownership of one vehicle")
 
+                    .cboVehicle.Text = "Ford"
+                    .mnuMaintenance.PerformClick()
+                    Assert(Messages.Last().StartsWith("Error:"), "a typed vehicle gives an error, not a report: " & Messages.Last())
+
                     .mnuInsert.PerformClick()
                     Assert(Report(.mnuMaintenance).Count = 3, "Maintenance of all vehicles")
                     Assert(Report(.mnuFuelEconomy).Single() = "2005 Ford Focus|27.5", "Fuel Economy of all vehicles")
                     Assert(Report(.mnuCostOfOwnership).Last() = "Total Cost of Ownership|||105.00", "Cost of Ownership of all vehicles")
                     Dim events As List(Of String) = Report(.mnuAvailableEvents)
                     Assert(events.Count = 9 AndAlso events.Contains("Oil Change|Every 5,000 miles or 6 months"), "Available Events: " & String.Join(",", events))
+
+                    ' A failed report leaves the database usable for the next one.
+                    funExecuteSQL("UPDATE tblEventData SET mnyPaid = NULL WHERE fltMiles = 5000", 0)
+                    Assert(Report(.mnuCostOfOwnership).Count = 2 AndAlso Messages.Last().StartsWith("Error:"), "Cost of Ownership with no amount: " & Messages.Last())
+                    Assert(Report(.mnuMaintenance).Count = 3, "Maintenance after a failed report")
                 End With
             End Sub)
     End Sub

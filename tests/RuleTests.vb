@@ -122,6 +122,23 @@ Module RuleTests
             End Sub)
     End Sub
 
+    Public Sub QueriesKeepEveryRowAndFailedStatementsLeaveTheDatabaseUsable()
+        Program(
+            Sub()
+                Dim rows As Integer
+                Dim rs(,) As Object = Nothing
+                Assert(funExecuteQuerySQL("SELECT vchName, intEventID FROM tblEvent ORDER BY intEventID", rows, rs) AndAlso rows = 9, "query of every event")
+                Assert(rs(0, 0).ToString() = "vchName" AndAlso rs(1, 0).ToString() = "[Gas Top Off]" AndAlso rs(9, 0).ToString() = "Wiper Blades" AndAlso CInt(rs(9, 1)) = 9, "header and every row kept")
+
+                Assert(Not funExecuteSQL("INSERT INTO tblVehicle (intYear) VALUES (2005)", rows), "statement failing a constraint")
+                Assert(funExecuteQuerySQLCount("SELECT COUNT(*) FROM tblEvent") = 9, "usable after a failed statement")
+                Assert(funExecuteQuerySQLCount("SELECT COUNT(*) FROM tblNone") = 0, "failed count")
+                Assert(funExecuteSQL("DELETE FROM tblVehicle", rows), "usable after a failed count")
+                Assert(Not funExecuteQuerySQL("SELECT * FROM tblNone", rows, rs), "failed query")
+                Assert(funExecuteQuerySQLCount("SELECT COUNT(*) FROM tblEvent") = 9, "usable after a failed query")
+            End Sub)
+    End Sub
+
     Public Sub DeletedEntryNotWrittenBackBySave()
         Program(
             Sub()
