@@ -10,7 +10,7 @@ Public Class frmMain
     ''' </summary>
     Public Sub subLoadDataToForm()
 
-        On Error GoTo L0
+        On Error GoTo Err_Handler
 
         Dim rsrData As IDataReader
         Dim cmCommand As Data.SqlServerCe.SqlCeCommand
@@ -63,7 +63,7 @@ Public Class frmMain
         If strCurrentEvent <> "" Then cboEvent.Text = strCurrentEvent
 
         Exit Sub
-L0:
+Err_Handler:
         MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
@@ -73,7 +73,7 @@ L0:
     ''' </summary>
     Public Sub subLoadEventData(ByVal strVehicle As String, ByVal strEvent As String)
 
-        On Error GoTo L0
+        On Error GoTo Err_Handler
 
         Dim intWidth As Integer
         Dim i As Integer
@@ -158,7 +158,7 @@ L0:
         sqlCE.Close()
 
         Exit Sub
-L0:
+Err_Handler:
         MsgBox("Error:" & vbLf & Err.Description)
         sqlCE.Close()
     End Sub
@@ -169,7 +169,7 @@ L0:
     ''' </summary>
     Public Sub subSaveEventData()
 
-        On Error GoTo L0
+        On Error GoTo Err_Handler
 
         Dim intPosition As Integer
         Dim blnFound As Boolean
@@ -247,7 +247,7 @@ L0:
         End If
 
         Exit Sub
-L0:     MsgBox("Error:" & vbLf & Err.Description)
+Err_Handler: MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
     ''' <summary>
@@ -399,7 +399,7 @@ L0:     MsgBox("Error:" & vbLf & Err.Description)
     ''' </summary>
     Private Sub mnuInsert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuInsert.Click
 
-        On Error GoTo L0
+        On Error GoTo Err_Handler
 
         cboVehicle.Text = ""
         cboEvent.Text = ""
@@ -409,7 +409,7 @@ L0:     MsgBox("Error:" & vbLf & Err.Description)
         txtEventDataID.Text = "0"
 
         Exit Sub
-L0:
+Err_Handler:
         MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
@@ -419,7 +419,7 @@ L0:
     ''' </summary>
     Private Sub mnuDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
 
-        On Error GoTo L0
+        On Error GoTo Err_Handler
 
         Dim intEventDataID As Integer
         Dim blnResult As Boolean
@@ -442,7 +442,7 @@ L0:
             End If
         End If
         Exit Sub
-L0:
+Err_Handler:
         MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
@@ -461,7 +461,7 @@ L0:
     End Sub
 
     Private Sub mnuMaintenance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMaintenance.Click
-        On Error GoTo L0
+        On Error GoTo Err_Handler
 
         Dim intPosition As Integer
         Dim strVehicle As String
@@ -478,12 +478,12 @@ L0:
         frmReports.subLoadReport("Maintenance", intPosition)
         frmReports.ShowDialog()
         Exit Sub
-L0:
+Err_Handler:
         MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
     Private Sub mnuFuelEconomy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFuelEconomy.Click
-        On Error GoTo L0
+        On Error GoTo Err_Handler
 
         Dim intPosition As Integer
         Dim strVehicle As String
@@ -498,12 +498,12 @@ L0:
         frmReports.subLoadReport("Fuel Economy", intPosition)
         frmReports.ShowDialog()
         Exit Sub
-L0:
+Err_Handler:
         MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
     Private Sub mnuCostOfOwnership_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCostOfOwnership.Click
-        On Error GoTo L0
+        On Error GoTo Err_Handler
 
         Dim intPosition As Integer
         Dim strVehicle As String
@@ -518,7 +518,7 @@ L0:
         frmReports.subLoadReport("Cost of Ownership", intPosition)
         frmReports.ShowDialog()
         Exit Sub
-L0:
+Err_Handler:
         MsgBox("Error:" & vbLf & Err.Description)
     End Sub
 
