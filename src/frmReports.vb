@@ -246,7 +246,7 @@ Public Class frmReports
         Exit Sub
 
 Err_Handler:
-        MsgBox("Error:" + Chr(10) + Err.Description)
+        MsgBox("Error:" + vbLf + Err.Description)
         If Not rs Is Nothing Then rs.Close()
         sqlCE.Close()
 
@@ -288,7 +288,7 @@ Err_Handler:
         Exit Sub
 
 Err_Handler:
-        MsgBox("Error:" + Chr(10) + Err.Description)
+        MsgBox("Error:" + vbLf + Err.Description)
 
     End Sub
 

@@ -33,7 +33,7 @@ Module modData
         Exit Function
 
 Err_Handler:
-        MsgBox("Error:" + Chr(10) + Err.Description)
+        MsgBox("Error:" + vbLf + Err.Description)
         sqlCE.Close()
         funExecuteSQL = False
 
@@ -95,7 +95,7 @@ Err_Handler:
         Exit Function
 
 Err_Handler:
-        MsgBox("Error:" + Chr(10) + Err.Description)
+        MsgBox("Error:" + vbLf + Err.Description)
         If Not rs Is Nothing Then rs.Close()
         sqlCE.Close()
         funExecuteQuerySQL = False
@@ -143,7 +143,7 @@ Err_Exit:
         Exit Function
 
 Err_Handler:
-        MsgBox("Error:" + Chr(10) + Err.Description)
+        MsgBox("Error:" + vbLf + Err.Description)
         If Not rs Is Nothing Then rs.Close()
         sqlCE.Close()
         GoTo Err_Exit
