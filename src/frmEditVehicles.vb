@@ -4,10 +4,9 @@ Public Class frmEditVehicles
     Sub subLoadVehiclesToListView()
         On Error GoTo myError
 
-        Dim w As Integer, i As Integer
-        Dim j As Int64
+        Dim intWidth As Integer, i As Integer
         Dim myReader As IDataReader
-        Dim myCMD As New SqlServerCe.SqlCeCommand
+        Dim myCMD As SqlServerCe.SqlCeCommand
         myReader = Nothing
         Dim myitem As New ListViewItem
 
@@ -36,18 +35,18 @@ Public Class frmEditVehicles
                     ' The last field is intVehicleID; width 0 hides it while SubItems(3) still
                     ' holds the key that save and delete depend on.
                     If i = myReader.FieldCount - 1 Then
-                        w = 0
+                        intWidth = 0
                     ElseIf i = 0 Then
                         ' Width example: four fields give three visible columns; with a list width
                         ' of 240 each gets 240 / 3 = 80, and the first gets 80 - 20 = 60. No
                         ' visible column goes below 25.
-                        w = (lvwVehicles.Width / (myReader.FieldCount - 1)) - 20
-                        If w < 25 Then w = 25
+                        intWidth = (lvwVehicles.Width / (myReader.FieldCount - 1)) - 20
+                        If intWidth < 25 Then intWidth = 25
                     Else
-                        w = (lvwVehicles.Width / (myReader.FieldCount - 1))
-                        If w < 25 Then w = 25
+                        intWidth = (lvwVehicles.Width / (myReader.FieldCount - 1))
+                        If intWidth < 25 Then intWidth = 25
                     End If
-                    lvwVehicles.Columns.Add(myReader.GetName(i), w, HorizontalAlignment.Left)
+                    lvwVehicles.Columns.Add(myReader.GetName(i), intWidth, HorizontalAlignment.Left)
                 Next i
             End If
             myitem = New ListViewItem
@@ -74,7 +73,7 @@ myError:
 #Region "subSaveVehicles - Sub: Save Data from ListView"
     Sub subSaveVehicles()
         On Error GoTo myError
-        Dim m As Long, n As Long, k As Integer
+        Dim m As Long, n As Long, intRows As Integer
         Dim intVehicleID As Integer, intYear As Integer
         Dim strBrand As String, strModel As String, blnExists As Boolean
         Dim blnOutput As Boolean
@@ -146,10 +145,10 @@ myError:
                 ' Single quotes are doubled so they stay inside the SQL string literals.
                 blnOutput = funExecuteSQL("UPDATE tblVehicle " & _
                     "SET intYear=" & intYear.ToString & ", vchBrand='" & Replace(strBrand, "'", "''") & "', vchModel='" & Replace(strModel, "'", "''") & "' " & _
-                    "WHERE intVehicleID=" & intVehicleID.ToString, k)
+                    "WHERE intVehicleID=" & intVehicleID.ToString, intRows)
             Else
                 blnOutput = funExecuteSQL("INSERT INTO tblVehicle (intYear, vchBrand, vchModel) " & _
-                    "VALUES (" & intYear.ToString & ", '" & Replace(strBrand, "'", "''") & "', " & "'" & Replace(strModel, "'", "''") & "')", k)
+                    "VALUES (" & intYear.ToString & ", '" & Replace(strBrand, "'", "''") & "', " & "'" & Replace(strModel, "'", "''") & "')", intRows)
             End If
 
         Next n
@@ -229,19 +228,19 @@ myError:
 
     Private Sub mnuDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
         On Error GoTo myError
-        Dim j As Integer
+        Dim intRows As Integer
         Dim blnOutput As Boolean
 
         If lvwVehicles.Items.Count > 0 And lvwVehicles.SelectedIndices.Count > 0 Then
             ' The ID comes from txtVehicleID, which the selection handler fills, not from the
             ' selected item itself.
-            Dim lngVehicleID As Integer = CInt(txtVehicleID.Text)
+            Dim intVehicleID As Integer = CInt(txtVehicleID.Text)
             If MsgBox("This action will remove all records entered for this vehicle. Continue with delete?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                 Cursor.Current = Cursors.WaitCursor
                 ' Event rows go first, so no tblEventData rows are left holding the ID of a
                 ' removed vehicle.
-                blnOutput = funExecuteSQL("DELETE FROM tblEventData WHERE intVehicleID=" & lngVehicleID.ToString, j)
-                blnOutput = funExecuteSQL("DELETE FROM tblVehicle WHERE intVehicleID=" & lngVehicleID.ToString, j)
+                blnOutput = funExecuteSQL("DELETE FROM tblEventData WHERE intVehicleID=" & intVehicleID.ToString, intRows)
+                blnOutput = funExecuteSQL("DELETE FROM tblVehicle WHERE intVehicleID=" & intVehicleID.ToString, intRows)
                 subLoadVehiclesToListView()
                 Cursor.Current = Cursors.Default
             End If

@@ -171,14 +171,13 @@ Err_Handler:
 
         On Error GoTo Err_Handler
 
-        Dim intPosition As Integer
+        Dim intEventDataID As Integer
         Dim blnFound As Boolean
         Dim dblMiles As Double
         Dim dblGallons As Double
         Dim dblPrice As Double
         Dim dtmDate As Date
-        Dim lngCount As Integer
-        Dim lngStop As Long
+        Dim intCount As Integer
         Dim intVehicle As Integer
         Dim intEvent As Integer
         Dim lviAdd As New ListViewItem
@@ -197,14 +196,14 @@ Err_Handler:
                     intEvent = Replace(Replace(Trim(Microsoft.VisualBasic.Right(cboEvent.Text, 100)), "[", ""), "]", "")
                     ' Both sides are the same formatted text ("12.00"), because txtEventDataID is
                     ' copied from this subitem on selection.
-                    For lngCount = 0 To lvwEvents.Items.Count - 1
-                        If lvwEvents.Items(lngCount).SubItems(4).Text = txtEventDataID.Text Then
+                    For intCount = 0 To lvwEvents.Items.Count - 1
+                        If lvwEvents.Items(intCount).SubItems(4).Text = txtEventDataID.Text Then
                             blnFound = True
-                            lvwEvents.Items(lngCount).Text = Format(mcEventDate.SelectionStart, "yyyy/MM/dd")
-                            lvwEvents.Items(lngCount).SubItems(1).Text = txtMiles.Text
-                            lvwEvents.Items(lngCount).SubItems(2).Text = txtGallons.Text
-                            lvwEvents.Items(lngCount).SubItems(3).Text = txtPrice.Text
-                            lvwEvents.Items(lngCount).SubItems(4).Text = txtEventDataID.Text
+                            lvwEvents.Items(intCount).Text = Format(mcEventDate.SelectionStart, "yyyy/MM/dd")
+                            lvwEvents.Items(intCount).SubItems(1).Text = txtMiles.Text
+                            lvwEvents.Items(intCount).SubItems(2).Text = txtGallons.Text
+                            lvwEvents.Items(intCount).SubItems(3).Text = txtPrice.Text
+                            lvwEvents.Items(intCount).SubItems(4).Text = txtEventDataID.Text
                         End If
                     Next
                     ' A new row carries ID "0", which the write loop below treats as not yet
@@ -223,15 +222,14 @@ Err_Handler:
 
                     ' Rows whose ID exists in tblEventData are updated, all others inserted. Every
                     ' row is written with the vehicle and event chosen now.
-                    lngStop = lvwEvents.Items.Count - 1
-                    For lngCount = 0 To lngStop
-                        dtmDate = CDate(lvwEvents.Items(lngCount).Text)
-                        dblMiles = CDbl(lvwEvents.Items(lngCount).SubItems(1).Text)
-                        dblGallons = CDbl(lvwEvents.Items(lngCount).SubItems(2).Text)
-                        dblPrice = CDbl(lvwEvents.Items(lngCount).SubItems(3).Text)
-                        intPosition = CInt(lvwEvents.Items(lngCount).SubItems(4).Text)
-                        If funExecuteQuerySQLCount("SELECT COUNT(intEventDataID) FROM tblEventData WHERE intEventDataID = " & intPosition.ToString) > 0 Then
-                            blnResult = funExecuteSQL("UPDATE tblEventData SET intVehicleID=" & intVehicle.ToString & ", intEventID=" & intEvent.ToString & ", dtmTimeStamp='" & dtmDate.ToString & "', fltMiles=" & dblMiles.ToString & ", fltGallons=" & dblGallons.ToString & ", mnyPaid=" & dblPrice.ToString & " WHERE inteventdataID=" & intPosition.ToString, intRows)
+                    For intCount = 0 To lvwEvents.Items.Count - 1
+                        dtmDate = CDate(lvwEvents.Items(intCount).Text)
+                        dblMiles = CDbl(lvwEvents.Items(intCount).SubItems(1).Text)
+                        dblGallons = CDbl(lvwEvents.Items(intCount).SubItems(2).Text)
+                        dblPrice = CDbl(lvwEvents.Items(intCount).SubItems(3).Text)
+                        intEventDataID = CInt(lvwEvents.Items(intCount).SubItems(4).Text)
+                        If funExecuteQuerySQLCount("SELECT COUNT(intEventDataID) FROM tblEventData WHERE intEventDataID = " & intEventDataID.ToString) > 0 Then
+                            blnResult = funExecuteSQL("UPDATE tblEventData SET intVehicleID=" & intVehicle.ToString & ", intEventID=" & intEvent.ToString & ", dtmTimeStamp='" & dtmDate.ToString & "', fltMiles=" & dblMiles.ToString & ", fltGallons=" & dblGallons.ToString & ", mnyPaid=" & dblPrice.ToString & " WHERE inteventdataID=" & intEventDataID.ToString, intRows)
                         Else
                             blnResult = funExecuteSQL("INSERT INTO tblEventData (intVehicleID, intEventID, dtmTimeStamp, fltMiles, fltGallons, mnyPaid) VALUES (" & intVehicle.ToString & ", " & intEvent.ToString & ", '" & dtmDate.ToString & "', " & dblMiles.ToString & ", " & dblGallons.ToString & ", " & dblPrice.ToString & ")", intRows)
                         End If
@@ -463,19 +461,19 @@ Err_Handler:
     Private Sub mnuMaintenance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMaintenance.Click
         On Error GoTo Err_Handler
 
-        Dim intPosition As Integer
+        Dim intVehicle As Integer
         Dim strVehicle As String
 
         If cboVehicle.Text = "" Then
-            intPosition = 0
+            intVehicle = 0
         Else
             ' e.g. "... [12]" -> Right 10 -> "      [12]" -> Trim -> "[12]" -> Mid from 2, length
             ' 2 -> "12". Both brackets fit in 10 characters only for IDs of up to 8 digits. No
             ' vehicle selected passes 0.
             strVehicle = Trim(Microsoft.VisualBasic.Right(cboVehicle.Text, 10))
-            intPosition = CInt(Mid(strVehicle, 2, Len(strVehicle) - 2))
+            intVehicle = CInt(Mid(strVehicle, 2, Len(strVehicle) - 2))
         End If
-        frmReports.subLoadReport("Maintenance", intPosition)
+        frmReports.subLoadReport("Maintenance", intVehicle)
         frmReports.ShowDialog()
         Exit Sub
 Err_Handler:
@@ -485,17 +483,17 @@ Err_Handler:
     Private Sub mnuFuelEconomy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFuelEconomy.Click
         On Error GoTo Err_Handler
 
-        Dim intPosition As Integer
+        Dim intVehicle As Integer
         Dim strVehicle As String
 
         If cboVehicle.Text = "" Then
-            intPosition = 0
+            intVehicle = 0
         Else
             ' Same ID extraction as the Maintenance report.
             strVehicle = Trim(Microsoft.VisualBasic.Right(cboVehicle.Text, 10))
-            intPosition = CInt(Mid(strVehicle, 2, Len(strVehicle) - 2))
+            intVehicle = CInt(Mid(strVehicle, 2, Len(strVehicle) - 2))
         End If
-        frmReports.subLoadReport("Fuel Economy", intPosition)
+        frmReports.subLoadReport("Fuel Economy", intVehicle)
         frmReports.ShowDialog()
         Exit Sub
 Err_Handler:
@@ -505,17 +503,17 @@ Err_Handler:
     Private Sub mnuCostOfOwnership_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCostOfOwnership.Click
         On Error GoTo Err_Handler
 
-        Dim intPosition As Integer
+        Dim intVehicle As Integer
         Dim strVehicle As String
 
         If cboVehicle.Text = "" Then
-            intPosition = 0
+            intVehicle = 0
         Else
             ' Same ID extraction as the Maintenance report.
             strVehicle = Trim(Microsoft.VisualBasic.Right(cboVehicle.Text, 10))
-            intPosition = CInt(Mid(strVehicle, 2, Len(strVehicle) - 2))
+            intVehicle = CInt(Mid(strVehicle, 2, Len(strVehicle) - 2))
         End If
-        frmReports.subLoadReport("Cost of Ownership", intPosition)
+        frmReports.subLoadReport("Cost of Ownership", intVehicle)
         frmReports.ShowDialog()
         Exit Sub
 Err_Handler:

@@ -14,7 +14,7 @@ Public Class frmReports
     Sub subLoadReport(ByVal strReportName As String, Optional ByVal intVehicle As Integer = 0)
         On Error GoTo Err_Handler
 
-        Dim dbl As Double
+        Dim dblTotal As Double
         Dim intTotalCol As Integer
 
         Dim lviTotal As New ListViewItem
@@ -160,7 +160,7 @@ Public Class frmReports
                 End If
         End Select
 
-        dbl = 0
+        dblTotal = 0
 
         lvwReport.Items.Clear()
         ' Columns are cleared as well, because the header is rebuilt only while Columns.Count is
@@ -207,7 +207,7 @@ Public Class frmReports
 
                 ' A NULL amount becomes an empty string, which fails this conversion and goes to
                 ' Err_Handler, with the rows read so far already shown.
-                dbl = dbl + CType(lviTotal.SubItems(intTotalCol).Text, Double)
+                dblTotal = dblTotal + CType(lviTotal.SubItems(intTotalCol).Text, Double)
 
             End If
 
@@ -229,7 +229,7 @@ Public Class frmReports
             Next
 
             ' For example, 1234.5 shows as 1,234.50.
-            lviTotal.SubItems.Add(Format(dbl, "#,##0.00"))
+            lviTotal.SubItems.Add(Format(dblTotal, "#,##0.00"))
 
             lvwReport.Items.Add(lviTotal)
             lviTotal = Nothing

@@ -114,8 +114,7 @@ Err_Handler:
 
         Dim sqlCEcmd As SqlCeCommand
         Dim rs As IDataReader
-        Dim intCount As Integer
-        Dim lngValue As Integer
+        Dim intValue As Integer
 
         sqlCE.Open()
 
@@ -126,19 +125,17 @@ Err_Handler:
         rs = sqlCEcmd.ExecuteResultSet(ResultSetOptions.None)
 
 
-        intCount = 0
-        lngValue = 0
+        intValue = 0
 
         Do While rs.Read()
-            intCount = intCount + 1
-            lngValue = CInt(rs(0))
+            intValue = CInt(rs(0))
         Loop
 
         rs.Close()
         sqlCE.Close()
 
 Err_Exit:
-        funExecuteQuerySQLCount = lngValue
+        funExecuteQuerySQLCount = intValue
 
         Exit Function
 
