@@ -8,7 +8,7 @@ Public Class frmEditVehicles
         Dim myReader As IDataReader
         Dim myCMD As SqlServerCe.SqlCeCommand
         myReader = Nothing
-        Dim myitem As New ListViewItem
+        Dim myitem As ListViewItem
 
         sqlCE.Open()
         myCMD = sqlCE.CreateCommand
@@ -50,10 +50,10 @@ Public Class frmEditVehicles
                 Next i
             End If
             myitem = New ListViewItem
-            myitem.Text = (myReader.Item(0)).ToString
+            myitem.Text = myReader.Item(0).ToString
 
             For i = 1 To myReader.FieldCount - 1
-                myitem.SubItems.Add((myReader.Item(i)).ToString)
+                myitem.SubItems.Add(myReader.Item(i).ToString)
             Next i
 
             lvwVehicles.Items.Add(myitem)
@@ -73,11 +73,11 @@ myError:
 #Region "subSaveVehicles - Sub: Save Data from ListView"
     Sub subSaveVehicles()
         On Error GoTo myError
-        Dim m As Long, n As Long, intRows As Integer
+        Dim m As Integer, n As Integer, intRows As Integer
         Dim intVehicleID As Integer, intYear As Integer
         Dim strBrand As String, strModel As String, blnExists As Boolean
         Dim blnOutput As Boolean
-        Dim myitem As New ListViewItem
+        Dim myitem As ListViewItem
 
         blnExists = False
 
@@ -100,12 +100,12 @@ myError:
         ' Edits are written into the list first, matched on the hidden ID column; the database is
         ' updated from the list afterwards.
         For m = 0 To lvwVehicles.Items.Count - 1
-            If lvwVehicles.Items(CInt(m)).SubItems(3).Text = txtVehicleID.Text Then
+            If lvwVehicles.Items(m).SubItems(3).Text = txtVehicleID.Text Then
                 blnExists = True
-                lvwVehicles.Items(CInt(m)).Text = cboYear.Text
-                lvwVehicles.Items(CInt(m)).SubItems(1).Text = txtBrand.Text
-                lvwVehicles.Items(CInt(m)).SubItems(2).Text = txtModel.Text
-                lvwVehicles.Items(CInt(m)).SubItems(3).Text = txtVehicleID.Text
+                lvwVehicles.Items(m).Text = cboYear.Text
+                lvwVehicles.Items(m).SubItems(1).Text = txtBrand.Text
+                lvwVehicles.Items(m).SubItems(2).Text = txtModel.Text
+                lvwVehicles.Items(m).SubItems(3).Text = txtVehicleID.Text
 
             End If
         Next
@@ -135,10 +135,10 @@ myError:
         For n = 0 To lvwVehicles.Items.Count - 1
             ' A year or ID that is not numeric raises an error here and jumps to myError, ending
             ' the save partway through the list.
-            intYear = CInt(lvwVehicles.Items(CInt(n)).Text)
-            strBrand = lvwVehicles.Items(CInt(n)).SubItems(1).Text
-            strModel = lvwVehicles.Items(CInt(n)).SubItems(2).Text
-            intVehicleID = CInt(lvwVehicles.Items(CInt(n)).SubItems(3).Text)
+            intYear = CInt(lvwVehicles.Items(n).Text)
+            strBrand = lvwVehicles.Items(n).SubItems(1).Text
+            strModel = lvwVehicles.Items(n).SubItems(2).Text
+            intVehicleID = CInt(lvwVehicles.Items(n).SubItems(3).Text)
 
             'Update the record in the table.
             If funExecuteQuerySQLCount("SELECT COUNT(intVehicleID) FROM tblVehicle WHERE intVehicleID = " & intVehicleID.ToString) > 0 Then

@@ -79,7 +79,7 @@ Err_Handler:
         Dim i As Integer
         Dim rsrData As IDataReader
         Dim cmCommand As Data.SqlServerCe.SqlCeCommand
-        Dim lviAdd As New ListViewItem
+        Dim lviAdd As ListViewItem
 
         strVehicle = Replace(strVehicle, "[", "")
         strVehicle = Replace(strVehicle, "]", "")
@@ -180,7 +180,7 @@ Err_Handler:
         Dim intCount As Integer
         Dim intVehicle As Integer
         Dim intEvent As Integer
-        Dim lviAdd As New ListViewItem
+        Dim lviAdd As ListViewItem
         Dim blnResult As Boolean
         Dim intRows As Integer
 

@@ -17,7 +17,7 @@ Public Class frmReports
         Dim dblTotal As Double
         Dim intTotalCol As Integer
 
-        Dim lviTotal As New ListViewItem
+        Dim lviTotal As ListViewItem
 
         Dim intColumn As Integer
         Dim intWidth As Integer
@@ -182,7 +182,7 @@ Public Class frmReports
                         intWidth = CInt((lvwReport.Width / rs.FieldCount) - 20)
                         If intWidth < 25 Then intWidth = 25
                     Else
-                        intWidth = CInt((lvwReport.Width / rs.FieldCount))
+                        intWidth = CInt(lvwReport.Width / rs.FieldCount)
                         If intWidth < 25 Then intWidth = 25
                     End If
                     lvwReport.Columns.Add(rs.GetName(intColumn), intWidth, HorizontalAlignment.Left)
